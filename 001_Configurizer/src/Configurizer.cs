@@ -29,46 +29,40 @@ namespace Configurizer
     }
 
     [Guid("8C1546D5-CD8A-4AB6-992D-507FE43FD412")]
-    [ComImport]
     [ClassInterface(ClassInterfaceType.None)]
-    public class cAttributeDefClass : _cAttributeDef, cAttributeDef
+    public partial class cAttributeDefClass : _cAttributeDef, cAttributeDef
     {
         /// <summary>
         /// IncludeKeys defaults to true through DefaultParameterValue, so a call with no argument
         /// returns the name including keys.
         /// </summary>
         [DispId(1610809373)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.BStr)]
-        public virtual extern string FullName([Optional(), In, DefaultParameterValue(true)] bool IncludeKeys);
+        public virtual partial string FullName([Optional(), In, DefaultParameterValue(true)] bool IncludeKeys);
 
         /// <summary>
         /// The input travels as a VARIANT, so any boxed .NET value is accepted here; the returned
         /// string carries the engine's verdict on the value rather than throwing.
         /// </summary>
         [DispId(1610809377)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.BStr)]
-        public virtual extern string AcceptInput([In, MarshalAs(UnmanagedType.Struct)] object varInput);
+        public virtual partial string AcceptInput([In, MarshalAs(UnmanagedType.Struct)] object varInput);
 
         [DispId(1610809381)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.Struct)]
-        public virtual extern object CurrentValue();
+        public virtual partial object CurrentValue();
 
     }
 
     [ClassInterface(ClassInterfaceType.None)]
     [Guid("A51D21FF-0C4E-4ED6-AC75-6EFD0CEA784E")]
-    [ComImport()]
-    public class cAttributeDefsClass : _cAttributeDefs, cAttributeDefs, IEnumerable
+    public partial class cAttributeDefsClass : _cAttributeDefs, cAttributeDefs, IEnumerable
     {
 
         [DispId(-4)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, " + "Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
-        public virtual extern IEnumerator GetEnumerator();
+        public virtual partial IEnumerator GetEnumerator();
     }
 
     /// <summary>
@@ -125,39 +119,33 @@ namespace Configurizer
     [ClassInterface(ClassInterfaceType.None)]
     [Guid("3B0D43CD-6D8F-4414-B710-46CBF291BB46")]
     [ComSourceInterfaces("Configurizer.__cController\0\0")]
-    [ComImport()]
-    public class cControllerClass : _cController, cController, __cController_Event
+    public partial class cControllerClass : _cController, cController, __cController_Event
     {
         /// <summary>
         /// Every extern member here is bound by DispId and declared order to the COM vtable, so
         /// reordering members or changing a DispId breaks late and early binding alike.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.Interface)]
         [DispId(1610809360)]
-        public virtual extern cItemDef LoadItemFromDB([In, MarshalAs(UnmanagedType.BStr)] string strItemDefKey, [Optional(), In, MarshalAs(UnmanagedType.BStr)] string strDBServer, [Optional(), In, MarshalAs(UnmanagedType.BStr)] string strDBCatalog);
+        public virtual partial cItemDef LoadItemFromDB([In, MarshalAs(UnmanagedType.BStr)] string strItemDefKey, [Optional(), In, MarshalAs(UnmanagedType.BStr)] string strDBServer, [Optional(), In, MarshalAs(UnmanagedType.BStr)] string strDBCatalog);
 
         /// <summary>
         /// Call this after loading an item, and again after each accepted input, to see which
         /// attributes still need values before ProcessItem.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809363)]
         [return: MarshalAs(UnmanagedType.Interface)]
-        public virtual extern cInputAttributeDefs InputsNeeded();
+        public virtual partial cInputAttributeDefs InputsNeeded();
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809364)]
-        public virtual extern void SaveToFile([In, MarshalAs(UnmanagedType.BStr)] string strFilePathAndName);
+        public virtual partial void SaveToFile([In, MarshalAs(UnmanagedType.BStr)] string strFilePathAndName);
 
         [DispId(1610809368)]
         [return: MarshalAs(UnmanagedType.Interface)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern cItemDef LoadItemFromFile([In, MarshalAs(UnmanagedType.BStr)] string strFilePathAndName);
+        public virtual partial cItemDef LoadItemFromFile([In, MarshalAs(UnmanagedType.BStr)] string strFilePathAndName);
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809372)]
-        public virtual extern void ProcessItem();
+        public virtual partial void ProcessItem();
 
         /// <summary>
         /// Returns an ADODB Recordset that the caller owns and should close, to release the
@@ -165,49 +153,42 @@ namespace Configurizer
         /// </summary>
         [return: MarshalAs(UnmanagedType.Interface)]
         [DispId(1610809374)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern Recordset OpenCatalogFile([Optional(), In, MarshalAs(UnmanagedType.BStr)] string strCatalogPath);
+        public virtual partial Recordset OpenCatalogFile([Optional(), In, MarshalAs(UnmanagedType.BStr)] string strCatalogPath);
 
         /// <summary>
         /// An omitted release path is sent as a missing optional BSTR rather than an empty string,
         /// and the engine picks the path itself.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809375)]
-        public virtual extern void BuildCatalogFile([Optional(), In, MarshalAs(UnmanagedType.BStr)] string strReleasePath);
+        public virtual partial void BuildCatalogFile([Optional(), In, MarshalAs(UnmanagedType.BStr)] string strReleasePath);
     }
 
     [ClassInterface(ClassInterfaceType.None)]
-    [ComImport()]
     [Guid("F03A7FCB-C644-4EB4-8962-19C0354673BC")]
-    public class cErrorsClass : _cErrors, cErrors, IEnumerable
+    public partial class cErrorsClass : _cErrors, cErrors, IEnumerable
     {
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, " + "Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         [DispId(-4)]
         [TypeLibFunc(TypeLibFuncFlags.FHidden)]
-        public virtual extern IEnumerator GetEnumerator();
+        public virtual partial IEnumerator GetEnumerator();
 
         /// <summary>
         /// Clear empties the engine's error list; call it before a new operation so old errors are
         /// not counted with new ones.
         /// </summary>
         [DispId(1610809351)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern void Clear();
+        public virtual partial void Clear();
     }
 
     [Guid("E3B938DC-19C0-4A2B-B150-CC2C052A86DC")]
     [ClassInterface(ClassInterfaceType.None)]
-    [ComImport()]
-    public class cInputAttributeDefsClass : _cInputAttributeDefs, cInputAttributeDefs, IEnumerable
+    public partial class cInputAttributeDefsClass : _cInputAttributeDefs, cInputAttributeDefs, IEnumerable
     {
         [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         [DispId(-4)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, " + "Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
-        public virtual extern IEnumerator GetEnumerator();
+        public virtual partial IEnumerator GetEnumerator();
     }
 
     [ComImport()]
@@ -223,20 +204,17 @@ namespace Configurizer
     }
 
     [ClassInterface(ClassInterfaceType.None)]
-    [ComImport()]
     [Guid("43E677A8-4364-4C14-933D-9AD718551E05")]
-    public class cItemDefClass : _cItemDef, cItemDef
+    public partial class cItemDefClass : _cItemDef, cItemDef
     {
 
         [return: MarshalAs(UnmanagedType.BStr)]
         [DispId(1610809363)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern string FullName([Optional(), In, DefaultParameterValue(true)] bool IncludeKeys);
+        public virtual partial string FullName([Optional(), In, DefaultParameterValue(true)] bool IncludeKeys);
 
         [DispId(1610809367)]
         [return: MarshalAs(UnmanagedType.Interface)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern cItemDef RootItemDef();
+        public virtual partial cItemDef RootItemDef();
 
         /// <summary>
         /// Optional enum flags left out are passed as zero, meaning no inclusion flags; ReadOnly
@@ -244,8 +222,7 @@ namespace Configurizer
         /// </summary>
         [return: MarshalAs(UnmanagedType.Interface)]
         [DispId(1610809373)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
-        public virtual extern Recordset OutputRecordset([Optional(), In] CFZROutputItemInclusionFlag ItemInclusionFlags, [Optional(), In] CFZROutputAttributeInclusionFlag AttributeInclusionFlags, [Optional(), In] bool UseHierarchy, [Optional(), In, DefaultParameterValue(true)] bool ReadOnly, [Optional(), In] bool AllStringFields);
+        public virtual partial Recordset OutputRecordset([Optional(), In] CFZROutputItemInclusionFlag ItemInclusionFlags, [Optional(), In] CFZROutputAttributeInclusionFlag AttributeInclusionFlags, [Optional(), In] bool UseHierarchy, [Optional(), In, DefaultParameterValue(true)] bool ReadOnly, [Optional(), In] bool AllStringFields);
     }
 
     [ClassInterface(ClassInterfaceType.None)]
@@ -280,15 +257,13 @@ namespace Configurizer
 
     [Guid("158A8253-73A1-40DB-BD81-562974203E5F")]
     [ClassInterface(ClassInterfaceType.None)]
-    [ComImport()]
-    public class cListOfValuesClass : _cListOfValues, cListOfValues, IEnumerable
+    public partial class cListOfValuesClass : _cListOfValues, cListOfValues, IEnumerable
     {
 
         [DispId(-4)]
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, " + "Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         [TypeLibFunc(TypeLibFuncFlags.FHidden)]
-        public virtual extern IEnumerator GetEnumerator();
+        public virtual partial IEnumerator GetEnumerator();
     }
 
     [Guid("8EE34138-EECE-4536-A688-1272309A38DA")]

@@ -30,5 +30,26 @@ namespace Configurizer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.Struct)]
         object CurrentValue();
+
+        [DispId(1610809344)]
+        string Name { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get; }
+
+        [DispId(1610809345)]
+        string InputPrompt { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get; }
+
+        [DispId(1610809346)]
+        CFZRDataTypeEnum DataType { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+
+        [DispId(1610809347)]
+        bool HasDefault { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+
+        [DispId(1610809348)]
+        bool InputRequired { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+
+        [DispId(1610809349)]
+        cValidation CurrentValidation { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
+
+        [DispId(1610809350)]
+        cAttributeDefs ParentAttributeDefs { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
     }
 }

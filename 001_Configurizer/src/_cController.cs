@@ -56,5 +56,11 @@ namespace Configurizer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809375)]
         void BuildCatalogFile([In, Optional, MarshalAs(UnmanagedType.BStr)] string strReleasePath);
+
+        [DispId(1610809344)]
+        cItemDef ItemDef { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
+
+        [DispId(1610809345)]
+        cErrors Errors { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
     }
 }

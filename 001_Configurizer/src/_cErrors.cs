@@ -25,5 +25,8 @@ namespace Configurizer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809351)]
         void Clear();
+
+        [DispId(1610809344)]
+        int Count { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
 }

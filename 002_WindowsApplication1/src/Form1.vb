@@ -59,7 +59,7 @@ Public Class Form1
             tValidation = oAttributeDef.CurrentValidation
             If Not (tValidation Is Nothing) Then
 
-                If tValidation.Method = CFZRValidationMethodEnum.cfzrVMList Then
+                If tValidation.Method = CFZRValidationMethodEnum.cfzrValidateByLOV Then
                     tList = tValidation.LOV
                     For Each myValue In tList
                         validValuesString = validValuesString & ", " & CStr(myValue)
@@ -73,16 +73,17 @@ Public Class Form1
             End If
 
             Select Case oAttributeDef.DataType
-                Case CFZRDataTypeEnum.cfzrDTText
+                Case CFZRDataTypeEnum.cfzrAttText
                     dataType = "Text"
-                Case CFZRDataTypeEnum.cfzrDTNumeric
+                Case CFZRDataTypeEnum.cfzrAttNumber
                     dataType = "Numeric"
-                Case CFZRDataTypeEnum.cfzrDTDateTime
+                Case CFZRDataTypeEnum.cfzrAttDate
                     dataType = "Date/Time"
-                Case CFZRDataTypeEnum.cfzrDTBoolean
+                Case CFZRDataTypeEnum.cfzrAttBoolean
                     dataType = "Boolean"
             End Select
 
+            tPrompt = oAttributeDef.InputPrompt
             If Len(tPrompt) > 0 Then
                 tPrompt = oAttributeDef.FullName & vbCrLf & vbCrLf & tPrompt & vbCrLf & vbCrLf & "Valid Values:  " & validValuesString
             ElseIf Len(validValuesString) > 0 Then
@@ -146,7 +147,7 @@ Public Class Form1
             tValidation = oAttributeDef.CurrentValidation
             If Not (tValidation Is Nothing) Then
 
-                If tValidation.Method = CFZRValidationMethodEnum.cfzrVMList Then
+                If tValidation.Method = CFZRValidationMethodEnum.cfzrValidateByLOV Then
 
                     isLOV = True
                     newCboxCell = New DataGridViewComboBoxCell
