@@ -57,7 +57,7 @@ Public Class Form1Tests
     End Sub
 
     Private Function Output() As DataTable
-        Return CType(Find(Of DataGrid)("DataGrid1").DataSource, DataSet).Tables("Item")
+        Return CType(Find(Of DataGrid)("DataGrid1").DataSource, DataSet)?.Tables("Item")
     End Function
 
     <Fact>
@@ -120,6 +120,12 @@ Public Class Form1Tests
         Assert.Equal("Depth: At most half the width.", seen(5))
         Assert.Equal({"Width=120", "Finish=Oak", "Drawers=True", "Depth=50"}, Output().Rows.Cast(Of DataRow).Select(Function(r) r("Attribute") & "=" & CStr(r("Value"))))
         Assert.True(Find(Of Button)("goButton").Enabled)
+
+        ' A second run clears the output grid, which then takes and leaves the focus as before.
+        Click(Find(Of Button)("goButton"), New String() {Nothing})
+        Assert.Null(Output())
+        Find(Of DataGrid)("DataGrid1").Focus()
+        Find(Of Button)("goButton").Focus()
     End Sub
 
     <Fact>
@@ -128,7 +134,7 @@ Public Class Form1Tests
         Dim seen = Click(Find(Of Button)("goButton"), "Fabric", Nothing)
         Assert.Equal(2, seen.Count)
         Assert.StartsWith("Optional Date/Time Input: Chair[CHR-200].Delivery", seen(1))
-        Assert.Null(Find(Of DataGrid)("DataGrid1").DataSource)
+        Assert.Null(Output())
         Assert.True(Find(Of Button)("goButton").Enabled)
         Assert.True(Find(Of ComboBox)("itemsCombo").Enabled)
     End Sub

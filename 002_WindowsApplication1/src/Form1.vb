@@ -271,7 +271,9 @@ Public Class Form1
 
         TextBox1.Clear()                    'clear error text
         SplitContainer2.Panel2Collapsed = True
-        DataGrid1.DataSource = Nothing      'clear report
+        ' Bound to an empty DataSet, not to Nothing: unbound after a binding, Mono's DataGrid keeps
+        ' its columns and fails when it gets or loses the focus.
+        DataGrid1.SetDataBinding(New DataSet, "")      'clear report
         DataGridView1.Rows.Clear()
 
     End Sub
