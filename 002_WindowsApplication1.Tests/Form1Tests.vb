@@ -34,18 +34,11 @@ Public Class Form1Tests
     End Function
 
     ''' <summary>
-    ''' Clicks the item and answers the dialogs that it opens; returns what they showed.
+    ''' Clicks the button or menu item and answers the dialogs that it opens; returns what they showed.
     ''' </summary>
-    Private Function Click(ByVal item As ToolStripItem, ByVal ParamArray answers() As String) As List(Of String)
+    Private Function Click(ByVal buttonOrItem As Object, ByVal ParamArray answers() As String) As List(Of String)
         Using driver As New DialogDriver(answers)
-            item.PerformClick()
-            Return driver.Seen
-        End Using
-    End Function
-
-    Private Function Click(ByVal button As Button, ByVal ParamArray answers() As String) As List(Of String)
-        Using driver As New DialogDriver(answers)
-            button.PerformClick()
+            buttonOrItem.PerformClick()
             Return driver.Seen
         End Using
     End Function

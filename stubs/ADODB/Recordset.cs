@@ -3,6 +3,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Linq;
 
 namespace ADODB
 {
@@ -42,9 +43,8 @@ namespace ADODB
         public void AddNew()
         {
             CheckUpdatable();
-            Rows.Add(new object[Fields.Count]);
+            Rows.Add(Enumerable.Repeat<object>(DBNull.Value, Fields.Count).ToArray());
             Position = Rows.Count - 1;
-            for (int i = 0; i < Fields.Count; i++) Rows[Position][i] = DBNull.Value;
         }
 
         public void Update() => CheckUpdatable();
