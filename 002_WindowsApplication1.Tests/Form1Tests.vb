@@ -133,6 +133,25 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub GoWithTheItemFileMissingSaysSoAndLeavesTheControlsOn()
+        ' A folder named without a "/" is a local one, here relative to the current folder.
+        Dim current = Directory.GetCurrentDirectory()
+        Dim folder = Path.GetRandomFileName()
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Try
+            Directory.CreateDirectory(folder)
+            File.WriteAllText(Path.Combine(folder, "cfzrItms.xml"), "<Catalog><Item Item_Name='Lamp' Filename='Lamp.xml' /></Catalog>")
+            Click(MenuItem("OpenFromWebToolStripMenuItem"), folder)
+            Assert.StartsWith("WindowsApplication1: Could not find file:", Click(Find(Of Button)("goButton")).Single())
+        Finally
+            Directory.SetCurrentDirectory(current)
+        End Try
+        Assert.True(Find(Of Button)("goButton").Enabled)
+        Assert.True(Find(Of ComboBox)("itemsCombo").Enabled)
+        Assert.True(Find(Of CheckBox)("batchInputsCheckBox").Enabled)
+    End Sub
+
+    <Fact>
     Public Sub BatchApplyTakesTheRowsAndAddsNewlyNeededOnes()
         Find(Of CheckBox)("batchInputsCheckBox").Checked = True
         OpenCatalog(mSample, "Desk")

@@ -242,6 +242,7 @@ Public Class Form1
                 divider = "\"
                 If Not System.IO.File.Exists(mcatalogDirectory & divider & selectedItem) Then
                     MsgBox("Could not find file:" & vbCrLf & vbCrLf & mcatalogDirectory & divider & selectedItem, MsgBoxStyle.Information)
+                    SetControls(False)
                     Exit Sub
                 End If
             End If
@@ -389,7 +390,7 @@ Public Class Form1
                 ' The first rejected row stops the loop and is selected; rows after it are not
                 ' sent until the next Apply.
                 outcome = oAttrDef.AcceptInput(rw.Cells(3).Value)
-                If Not (outcome Is Nothing) Then
+                If Len(outcome) > 0 Then
                     MsgBox(outcome, MsgBoxStyle.Exclamation, "Input Invalid")
                     rw.Selected = True
                     Exit Sub
@@ -472,7 +473,9 @@ Public Class Form1
         Try
 
             If openFromWebSite Then
-                mcatalogDirectory = InputBox("Enter the URL for the catalog file:", "Open from Web", "http://")
+                Dim url As String = InputBox("Enter the URL for the catalog file:", "Open from Web", "http://")
+                If url = "" Then Exit Sub
+                mcatalogDirectory = url
             Else
 
                 If OpenFileDialog1.InitialDirectory = String.Empty Then
@@ -487,6 +490,8 @@ Public Class Form1
                     ' Only the directory is kept; goButton_Click joins it with the Filename value
                     ' of the chosen item.
                     mcatalogDirectory = System.IO.Path.GetDirectoryName(fn)
+                Else
+                    Exit Sub
                 End If
             End If
             mcfzrController = New cController
