@@ -21,6 +21,8 @@ namespace ADODB
 
     public class Recordset
     {
+        internal const string NoCurrentRecord = "Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.";
+
         internal List<object[]> Rows = new List<object[]>();
         internal int Position = -1;
 
@@ -53,7 +55,7 @@ namespace ADODB
 
         public void MoveNext()
         {
-            if (EOF) throw new InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.");
+            if (EOF) throw new InvalidOperationException(NoCurrentRecord);
             Position++;
         }
 
@@ -124,7 +126,7 @@ namespace ADODB
         }
 
         private object[] Current => mRecordset.EOF
-            ? throw new InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.")
+            ? throw new InvalidOperationException(Recordset.NoCurrentRecord)
             : mRecordset.Rows[mRecordset.Position];
     }
 }
