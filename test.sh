@@ -3,8 +3,8 @@
 # The database test wants PostgreSQL as .ci/run sets it up.
 set -euo pipefail
 cd "$(dirname "$0")"
-for project in 001_Configurizer.Tests 002_WindowsApplication1.Tests; do dotnet build -nologo -v q "$project"; done
+for project in Configurizer.Tests WindowsApplication1.Tests; do dotnet build -nologo -v q "$project"; done
 runner=(mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
-    001_Configurizer.Tests/bin/Debug/net48/Configurizer.Tests.dll
-    002_WindowsApplication1.Tests/bin/Debug/net48/WindowsApplication1.Tests.dll)
+    Configurizer.Tests/bin/Debug/net48/Configurizer.Tests.dll
+    WindowsApplication1.Tests/bin/Debug/net48/WindowsApplication1.Tests.dll)
 if [ -n "${DISPLAY:-}" ]; then "${runner[@]}"; else xvfb-run -a "${runner[@]}"; fi
