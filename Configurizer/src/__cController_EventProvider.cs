@@ -19,31 +19,13 @@ namespace Configurizer
         private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
         
         /// <summary>
-        /// Looks up the connection point for the interface ID below and starts an empty sink list.
-        /// Runs on the first add and again after the last handler is removed.
+        /// Looks up the connection point for the interface ID of __cController and starts an empty
+        /// sink list. Runs on the first add and again after the last handler is removed.
         /// </summary>
         private void Init()
         {
-            System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp;
-            System.Guid tmpGuid = new System.Guid(new byte[] {
-                        115,
-                        186,
-                        221,
-                        145,
-                        144,
-                        191,
-                        154,
-                        65,
-                        139,
-                        20,
-                        28,
-                        64,
-                        69,
-                        164,
-                        193,
-                        93});
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out tmp);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmp));
+            System.Guid interfaceId = typeof(__cController).GUID;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref interfaceId, out this.m_ConnectionPoint);
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
@@ -56,11 +38,9 @@ namespace Configurizer
                 // Each subscription gets its own sink and cookie, so every handler is a separate
                 // advise on the connection point.
                 __cController_SinkHelper eventSinkHelper = new __cController_SinkHelper();
-                int cookie = 0;
                 // Advise runs before the sink is stored, so if it throws, nothing is added to the
                 // list. The cookie is kept for Unadvise.
-                this.m_ConnectionPoint.Advise(eventSinkHelper, out cookie);
-                eventSinkHelper.m_dwCookie = cookie;
+                this.m_ConnectionPoint.Advise(eventSinkHelper, out eventSinkHelper.m_dwCookie);
                 eventSinkHelper.m_InputNeededDelegate = handler;
                 this.m_aEventSinkHelpers.Add(eventSinkHelper);
             }
@@ -105,9 +85,7 @@ namespace Configurizer
                     this.Init();
                 }
                 __cController_SinkHelper eventSinkHelper = new __cController_SinkHelper();
-                int cookie = 0;
-                this.m_ConnectionPoint.Advise(eventSinkHelper, out cookie);
-                eventSinkHelper.m_dwCookie = cookie;
+                this.m_ConnectionPoint.Advise(eventSinkHelper, out eventSinkHelper.m_dwCookie);
                 eventSinkHelper.m_SaveProgressUpdatedDelegate = handler;
                 this.m_aEventSinkHelpers.Add(eventSinkHelper);
             }
