@@ -26,23 +26,23 @@ namespace Configurizer
         /// </summary>
         public int m_dwCookie;
 
-        public void InputNeeded(ref cAttributeDef a)
+        public void InputNeeded(ref cAttributeDef oAttributeDef)
         {
             // With no handler attached, the event is ignored and returns at once.
             if (m_InputNeededDelegate != null)
             {
                 // The attribute is passed by reference, so a handler may replace it and the caller
                 // sees the new object.
-                m_InputNeededDelegate(ref a);
+                m_InputNeededDelegate(ref oAttributeDef);
                 return;
             }
         }
 
-        public void SaveProgressUpdated(float a)
+        public void SaveProgressUpdated(float sngProgress)
         {
             if (m_SaveProgressUpdatedDelegate != null)
             {
-                m_SaveProgressUpdatedDelegate(a);
+                m_SaveProgressUpdatedDelegate(sngProgress);
                 return;
             }
         }
