@@ -122,7 +122,7 @@ namespace Configurizer
     public partial class cControllerClass : _cController, cController, __cController_Event
     {
         /// <summary>
-        /// Every extern member here is bound by DispId and declared order to the COM vtable, so
+        /// Every member here is bound by DispId and declared order to the COM vtable, so
         /// reordering members or changing a DispId breaks late and early binding alike.
         /// </summary>
         [return: MarshalAs(UnmanagedType.Interface)]
