@@ -220,7 +220,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub goButton_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles goButton.Click
+    Private Sub goButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles goButton.Click
         'When fully loaded,  user selects GO, 
         'then GO is disabled
         'GO is enabled when item processing is completed 
