@@ -486,10 +486,9 @@ Public Class Form1
                 End If
                 OpenFileDialog1.CheckFileExists = True
                 If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    Dim fn As String = OpenFileDialog1.FileName
                     ' Only the directory is kept; goButton_Click joins it with the Filename value
                     ' of the chosen item.
-                    mcatalogDirectory = System.IO.Path.GetDirectoryName(fn)
+                    mcatalogDirectory = System.IO.Path.GetDirectoryName(OpenFileDialog1.FileName)
                 Else
                     Exit Sub
                 End If
